@@ -1,0 +1,24 @@
+Public Module Module2
+    'Librerira varie
+    Public OPN
+    Public MSG
+    Public STY
+    Public Sub Messaggi()
+        ' STY 0-2 show OK with a critical, warning or information icon, 3 shows Yes/No, others
+        ' plain OK.
+        Select Case STY
+            Case 0
+                    OPN = MsgBox(MSG, 0 + 16)
+            Case 1
+                    OPN = MsgBox(MSG, 0 + 48)
+            Case 2
+                    OPN = MsgBox(MSG, 0 + 64)
+            Case 3
+                    OPN = MsgBox(MSG, 4)
+            Case Else
+                    OPN = MsgBox(MSG, 0)
+        End Select
+        Errore = 0
+    End Sub
+
+End Module
