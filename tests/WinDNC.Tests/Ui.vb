@@ -20,7 +20,9 @@ Module Ui
         Messages.Clear()
         Answers.Clear()
         Dim Form As New WinDNC.Form1
-        Form.CreateControl()
+        ' Creates the window without showing it (Load would start the activation check), so that
+        ' the form's timers and the port's events run on this thread.
+        Dim Handle = Form.Handle
         Return Form
     End Function
 
