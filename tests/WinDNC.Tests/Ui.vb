@@ -59,7 +59,9 @@ Module Ui
         Else
             Dim Controls = Dialog.Controls.Cast(Of Control)
             Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = CStr(Reply)
-            Controls.OfType(Of Button).First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
+            Dim Accept = Controls.OfType(Of Button).First(Function(b) b.Text = "Open" OrElse b.Text = "Save")
+            ' Clicked after this tick, so that a question the dialog asks is answered by the next one.
+            Dialog.BeginInvoke(New MethodInvoker(AddressOf Accept.PerformClick))
         End If
     End Sub
 
