@@ -3,7 +3,7 @@
 ''' every refusal ends the program. xdotool answers its dialogs.
 ''' </summary>
 Public Class ActivationTests
-    Private ReadOnly Folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+    Private ReadOnly Folder As String = NewFolder()
     Private ReadOnly KeyFile As String = Path.Combine(Folder, "c:\WinCNC.sn")
 
     Private Function StartProgram() As Process
@@ -26,14 +26,18 @@ Public Class ActivationTests
         Next
     End Sub
 
+    Private Shared Sub AssertEnds(Program As Process)
+        Dim Ended = Program.WaitForExit(10000)
+        If Not Ended Then Program.Kill()
+        Assert.True(Ended)
+    End Sub
+
     <Fact>
     Sub StoredWrongKeyEndsTheProgram()
         File.WriteAllText(KeyFile, "0" & vbCrLf)
         Using Program = StartProgram()
             AtWindow("WinDNC", "key Return")
-            Dim Ended = Program.WaitForExit(10000)
-            If Not Ended Then Program.Kill()
-            Assert.True(Ended)
+            AssertEnds(Program)
         End Using
         Assert.Equal("0" & vbCrLf, File.ReadAllText(KeyFile))
     End Sub
@@ -45,9 +49,7 @@ Public Class ActivationTests
             AtWindow("ATTIVAZIONE PROGRAMMA", "type 0")
             AtWindow("ATTIVAZIONE PROGRAMMA", "key Return")
             AtWindow("WinDNC", "key Return")
-            Dim Ended = Program.WaitForExit(10000)
-            If Not Ended Then Program.Kill()
-            Assert.True(Ended)
+            AssertEnds(Program)
         End Using
         Assert.False(File.Exists(KeyFile))
     End Sub

@@ -12,7 +12,7 @@ Module Ui
     Private ReadOnly Answers As New Queue(Of Object)
 
     Function NewForm() As WinDNC.Form1
-        Directory.SetCurrentDirectory(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName)
+        Directory.SetCurrentDirectory(NewFolder())
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WinDNC.ini"), "c:\WinDNC.ini")
         WinDNC.NomeFile = ""
         WinDNC.ReadVariabili()
@@ -25,13 +25,17 @@ Module Ui
         Return Form
     End Function
 
+    Function NewFolder() As String
+        Return Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+    End Function
+
     Sub Click(Button As Button)
         GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Button, {EventArgs.Empty})
     End Sub
 
     ''' <summary>
     ''' Queues the answers to the next dialogs: a DialogResult for a message box, a path for a file
-    ''' dialog, Nothing to cancel it, or an action for any other dialog.
+    ''' dialog, or an action for any other dialog.
     ''' </summary>
     Sub Answer(ParamArray Replies() As Object)
         For Each Reply In Replies
@@ -53,8 +57,6 @@ Module Ui
             Dialog.DialogResult = CType(Reply, DialogResult)
         ElseIf TypeOf Reply Is Action(Of Form) Then
             CType(Reply, Action(Of Form))(Dialog)
-        ElseIf Reply Is Nothing Then
-            Dialog.DialogResult = DialogResult.Cancel
         Else
             Dim Controls = Dialog.Controls.Cast(Of Control)
             Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = CStr(Reply)
