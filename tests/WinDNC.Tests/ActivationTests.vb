@@ -17,9 +17,12 @@ Public Class ActivationTests
         Return Process.Start(Start)
     End Function
 
-    ''' <summary>Waits for the visible window of that title, then types or presses a key.</summary>
+    ''' <summary>
+    ''' Waits for the visible window of that title, then types or presses a key. The search is asked
+    ''' again when it fails, as xdotool ends with 1 when a window closes while it looks at it.
+    ''' </summary>
     Private Shared Sub AtWindow(Title As String, Action As String)
-        For Each Line In {"timeout 20 xdotool search --sync --onlyvisible --name ""^" & Title & "$""", "xdotool sleep 0.5 " & Action}
+        For Each Line In {"for Try in $(seq 100); do xdotool search --onlyvisible --name ""^" & Title & "$"" && exit; sleep 0.2; done; exit 1", "xdotool sleep 0.5 " & Action}
             Dim Tool = Process.Start(New ProcessStartInfo("bash", "-c '" & Line & "'") With {.UseShellExecute = False})
             Tool.WaitForExit()
             Assert.Equal(0, Tool.ExitCode)
