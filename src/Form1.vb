@@ -208,11 +208,11 @@ ErrCom:
         SaveFileDialog1.FileName = ""
         SaveFileDialog1.DefaultExt = ".txt"
         SaveFileDialog1.ShowDialog()
-        NomeFile = SaveFileDialog1.FileName
-        ' A cancelled dialog returns an empty name. NomeFile has already been replaced by then.
-        If NomeFile = "" Then
+        ' A cancelled dialog returns an empty name and leaves NomeFile as it was.
+        If SaveFileDialog1.FileName = "" Then
             Exit Sub
         End If
+        NomeFile = SaveFileDialog1.FileName
 
         On Error GoTo err10
 
@@ -246,15 +246,15 @@ err10:
     End Sub
 
     ''' <summary>
-    ''' NomeFile is replaced even when the dialog is cancelled.
+    ''' NomeFile is replaced only when a file is chosen, so a cancelled dialog keeps the file to send.
     ''' </summary>
     Private Sub Aprifile()
         OpenFileDialog1.FileName = ""
         OpenFileDialog1.ShowDialog()
-        NomeFile = OpenFileDialog1.FileName
-        If NomeFile = "" Then
+        If OpenFileDialog1.FileName = "" Then
             Exit Sub
         End If
+        NomeFile = OpenFileDialog1.FileName
 
         On Error GoTo err10
 

@@ -47,6 +47,23 @@ Public Class EditFileTests
     End Sub
 
     <Theory>
+    <InlineData("Button4")>
+    <InlineData("Button5")>
+    Sub CancelledFileDialogKeepsTheFileToSend(Button As String)
+        Dim Form = NewForm()
+        Dim Source = Path.GetFullPath("programma.nc")
+        File.WriteAllText(Source, "G1 X1")
+        Answer(Source)
+        Click(Form.Button5)
+        Dim Cancel As New Action(Of Form)(Sub(Dialog) Dialog.Controls.OfType(Of Button).First(Function(b) b.Text = "Cancel").PerformClick())
+        Answer(If(Button = "Button5", {DialogResult.Yes, Cancel}, {Cancel}))
+        Click(CType(Form.Controls(Button), Button))
+
+        Assert.Equal(Source, WinDNC.NomeFile)
+        Assert.Equal("G1 X1", Form.RichTextBox1.Text)
+    End Sub
+
+    <Theory>
     <InlineData("Button4", "/proc/salvato.nc", "Impossibile scrivere il file /proc/salvato.nc.")>
     <InlineData("Button5", "/proc/self/mem", "Impossibile leggere il file /proc/self/mem.")>
     Sub FileThatCannotBeWrittenOrReadShowsTheError(Button As String, Target As String, Expected As String)
