@@ -95,7 +95,7 @@ Public Class Form1
             Me.Timer2.Enabled = True
         Else
             If RichTextBox1.TextLength > 0 Then
-                MSG = "I dati presenti nella finestra saranno sovrascritti e quindi persi!" & Chr(13) & Chr(10) & "Vuoi continuare?"
+                MSG = "I dati presenti nella finestra saranno sovrascritti e quindi persi!" & vbCrLf & "Vuoi continuare?"
                 STY = 3
                 ' Messaggi reads MSG and STY. With STY = 3 the operator's answer comes back in
                 ' OPN.
@@ -117,7 +117,7 @@ Public Class Form1
         End If
         Exit Sub
 ErrorCom:
-        MSG = "Errore da seriale!!" & Chr(13) + Chr(10) & "Ricezione interrotta."
+        MSG = "Errore da seriale!!" & vbCrLf & "Ricezione interrotta."
         STY = 0
         Messaggi()
     End Sub
@@ -152,7 +152,7 @@ ErrorCom:
             ' DSR is checked only after the port is open. If the CNC is not asserting it, the port
             ' is closed again.
             If MSComm1.DSRHolding = False Then
-                MSG = "CNC non pronto a ricevere!" & Chr(13) + Chr(10) & "Trasmissione interrotta."
+                MSG = "CNC non pronto a ricevere!" & vbCrLf & "Trasmissione interrotta."
                 STY = 0
                 Messaggi()
                 MSComm1.PortOpen = False
@@ -167,7 +167,7 @@ ErrorCom:
         End If
         Exit Sub
 ErrCom:
-        MSG = "Errore da seriale!!" & Chr(13) + Chr(10) & "Trasmissione interrotta."
+        MSG = "Errore da seriale!!" & vbCrLf & "Trasmissione interrotta."
         STY = 0
         Messaggi()
     End Sub
@@ -235,7 +235,7 @@ err10:
         Button3.BackColor = System.Drawing.SystemColors.Control
         SetCOM()
         If RichTextBox1.TextLength > 0 Then
-            MSG = "I dati presenti nella finestra saranno sovrascritti e quindi persi!" & Chr(13) & Chr(10) & "Vuoi continuare?"
+            MSG = "I dati presenti nella finestra saranno sovrascritti e quindi persi!" & vbCrLf & "Vuoi continuare?"
             STY = 3
             Messaggi()
             If OPN = MsgBoxResult.No Then
@@ -335,52 +335,52 @@ ErrorCom:
         Dim InBuff As String
         Select Case MSComm1.CommEvent
             Case comEventBreak     'Ricezione interruzione
-                MSG = "Errore da seriale!!" & Chr(13) + Chr(10) & "Ricezione di un segnale di interruzione."
+                MSG = "Errore da seriale!!" & vbCrLf & "Ricezione di un segnale di interruzione."
                 STY = 0
                 Messaggi()
                 SetCOM()
             Case comEventCDTO      'CD (RLSD) timeout
-                MSG = "Errore da seriale!!" & Chr(13) + Chr(10) & "CD (RLSD) Timeout."
+                MSG = "Errore da seriale!!" & vbCrLf & "CD (RLSD) Timeout."
                 STY = 0
                 Messaggi()
                 SetCOM()
             Case comEventCTSTO     'CTS timeout
-                MSG = "Errore da seriale!!" & Chr(13) + Chr(10) & "CTS Timeout."
+                MSG = "Errore da seriale!!" & vbCrLf & "CTS Timeout."
                 STY = 0
                 Messaggi()
                 SetCOM()
             Case comEventDSRTO     'DSR timeout
-                MSG = "Errore da seriale!!" & Chr(13) + Chr(10) & "DSR Timeout."
+                MSG = "Errore da seriale!!" & vbCrLf & "DSR Timeout."
                 STY = 0
                 Messaggi()
                 SetCOM()
             Case comEventFrame     'Errore di formato
-                MSG = "Errore da seriale!!" & Chr(13) + Chr(10) & "Errore di frame. L'hardware ha individuato un errore di frame."
+                MSG = "Errore da seriale!!" & vbCrLf & "Errore di frame. L'hardware ha individuato un errore di frame."
                 STY = 0
                 Messaggi()
                 SetCOM()
             Case comEventOverrun   'Errore Overrun 
-                MSG = "Errore da seriale!!" & Chr(13) + Chr(10) & "Overrun della porta. L'hardware non ha letto un carattere prima dell'arrivo del successivo e il carattere è andato perduto."
+                MSG = "Errore da seriale!!" & vbCrLf & "Overrun della porta. L'hardware non ha letto un carattere prima dell'arrivo del successivo e il carattere è andato perduto."
                 STY = 0
                 Messaggi()
                 SetCOM()
             Case comEventRxOver    'Overflow del buffer di ricezione
-                MSG = "Errore da seriale!!" & Chr(13) + Chr(10) & "Overflow del buffer di ricezione. Spazio esaurito nel buffer di ricezione."
+                MSG = "Errore da seriale!!" & vbCrLf & "Overflow del buffer di ricezione. Spazio esaurito nel buffer di ricezione."
                 STY = 0
                 Messaggi()
                 SetCOM()
             Case comEventRxParity  'Errore di parita'
-                MSG = "Errore da seriale!!" & Chr(13) + Chr(10) & "Errore di parità. È stato rilevato un errore di parità."
+                MSG = "Errore da seriale!!" & vbCrLf & "Errore di parità. È stato rilevato un errore di parità."
                 STY = 0
                 Messaggi()
                 SetCOM()
             Case comEventTxFull    'Trasmissione buffer saturo
-                MSG = "Errore da seriale!!" & Chr(13) + Chr(10) & "Buffer di trasmissione pieno. Spazio esaurito nel buffer di trasmissione durante il tentativo di inserimento di un carattere."
+                MSG = "Errore da seriale!!" & vbCrLf & "Buffer di trasmissione pieno. Spazio esaurito nel buffer di trasmissione durante il tentativo di inserimento di un carattere."
                 STY = 0
                 Messaggi()
                 SetCOM()
             Case comEventDCB       'Errore nel recupero del DCB
-                MSG = "Errore da seriale!!" & Chr(13) + Chr(10) & "Errore imprevisto durante il recupero del DCB (Device Control Block) della porta."
+                MSG = "Errore da seriale!!" & vbCrLf & "Errore imprevisto durante il recupero del DCB (Device Control Block) della porta."
                 STY = 0
                 Messaggi()
                 SetCOM()
@@ -397,7 +397,7 @@ ErrorCom:
                         ISOToAscii(InBuff)                    'Traduce da carattere ISO a carattere Ascii standard
                     ' Receiving with this control type ends the whole program.
                     Case Is = "FILE BINARIO"
-                        MSG = "Modello CNC attualmente non supportato!" & Chr(13) & Chr(10) & "Programma terminato! Bye."
+                        MSG = "Modello CNC attualmente non supportato!" & vbCrLf & "Programma terminato! Bye."
                         STY = 0
                         Messaggi()
                         End
@@ -704,7 +704,7 @@ Tras2:
         StrScriv = ""
         StrScriv = StrLettura
         ' Aggin per il 2075
-        StrScriv = StrScriv & Chr(13)
+        StrScriv = StrScriv & vbCr
         MSComm1.Output = StrScriv
         Exit Sub
         

@@ -8,15 +8,15 @@ Public Module Module2
         ' plain OK.
         Select Case STY
             Case 0
-                    OPN = MsgBox(MSG, 0 + 16)
+                    OPN = MsgBox(MSG, MsgBoxStyle.Critical)
             Case 1
-                    OPN = MsgBox(MSG, 0 + 48)
+                    OPN = MsgBox(MSG, MsgBoxStyle.Exclamation)
             Case 2
-                    OPN = MsgBox(MSG, 0 + 64)
+                    OPN = MsgBox(MSG, MsgBoxStyle.Information)
             Case 3
-                    OPN = MsgBox(MSG, 4)
+                    OPN = MsgBox(MSG, MsgBoxStyle.YesNo)
             Case Else
-                    OPN = MsgBox(MSG, 0)
+                    OPN = MsgBox(MSG, MsgBoxStyle.OkOnly)
         End Select
         Errore = 0
     End Sub
