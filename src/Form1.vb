@@ -217,12 +217,11 @@ ErrCom:
         On Error GoTo err10
 
         ' An existing file is deleted before the save.
-        If Dir$(NomeFile) <> "" Then Kill((NomeFile))
+        If Dir$(NomeFile) <> "" Then Kill(NomeFile)
         RichTextBox1.SaveFile(NomeFile, RichTextBoxStreamType.PlainText)
         MsgBox("Dati salvati in " & NomeFile & ".", MsgBoxStyle.Information)
         Exit Sub
 err10:
-10:
         MsgBox("Impossibile scrivere il file " & NomeFile & ".", MsgBoxStyle.Critical)
 
     End Sub
@@ -264,7 +263,6 @@ err10:
         Me.Label1.Text = "File letto da " + NomeFile
         Exit Sub
 err10:
-10:
         MsgBox("Impossibile leggere il file " & NomeFile & ".", MsgBoxStyle.Critical)
     End Sub
 
@@ -287,17 +285,15 @@ err10:
     ''' the top of the file.
     ''' </summary>
     Private Sub SetCOM()
-        Dim A As Boolean
         Dim ParamCom As String
 
-        A = True
         Mem1 = 0
         FileClose(1)
         Timer3.Enabled = False
         On Error GoTo ErrorCom
         ' CommPort and Settings are changed only while the port is closed, so the port must be
         ' closed first.
-        If MSComm1.PortOpen = A Then MSComm1.PortOpen = False
+        If MSComm1.PortOpen Then MSComm1.PortOpen = False
         ' Serial is expected in the form "COMn". For example, "COM2" gives Mid = "2", which
         ' selects port 2.
         MSComm1.CommPort = Val(Mid(Serial, 4))
@@ -473,10 +469,8 @@ ErrorCom:
         Dim StrScriv As String
         Dim StrLettura As String
         Dim I, J As Object
-        Dim Err1 As Boolean
 
         'File Ascii
-        Err1 = True
         On Error GoTo ErrF1
         ' Mem1 = 0 means file 1 is not open yet. The first tick opens it and sends the leader.
         ' Later ticks send one line each until EOF.
@@ -488,7 +482,7 @@ ErrorCom:
             StrScriv = New String(Chr(0), 150)
             MSComm1.Output = StrScriv
         End If
-        If EOF(1) = Err1 Then GoTo Tras1
+        If EOF(1) Then GoTo Tras1
         StrLettura = LineInput(1)
         ' A blank line uses up one Timer3 tick and sends nothing, so blank lines are dropped from
         ' the transmission.
@@ -560,10 +554,8 @@ Tras1:
         Dim StrScriv As String
         Dim StrLettura As String
         Dim I, J As Object
-        Dim Err1 As Boolean
 
         'File Ascii
-        Err1 = True
         On Error GoTo ErrF1
         If Mem1 = 0 Then
             FileOpen(1, NomeFile, OpenMode.Input, OpenAccess.Read)
@@ -571,7 +563,7 @@ Tras1:
             StrScriv = Chr(&H1B) & Chr(&HA6) & "H" & Chr(&HC5) & ":" & Chr(&H12) & Chr(&HA5) & Chr(&HA0) & vbLf & Chr(&H8D) & Chr(&H8D)
             MSComm1.Output = StrScriv
         End If
-        If EOF(1) = Err1 Then GoTo Tras1
+        If EOF(1) Then GoTo Tras1
         StrLettura = LineInput(1)
         If StrLettura = "" Then Exit Sub
         StrScriv = ""
@@ -630,32 +622,27 @@ Tras1:
     ''' </summary>
     Private Sub Tx_BinaryToBinary()
         Dim StrLettura As String
-        Dim Err1 As Boolean
 
-        Err1 = True
         On Error GoTo ErrF2
         'Copia File Binario
         If Mem1 = 0 Then
             FileOpen(1, NomeFile, OpenMode.Binary, OpenAccess.Read)
             Mem1 = 1
         End If
-        If EOF(1) = Err1 Then GoTo Tras2
+        If EOF(1) Then GoTo Tras2
 
         ' FileGet fills as many bytes as the string is long, so the 32 spaces set the block size.
         StrLettura = New String(" ", 32)
 
         FileGet(1, StrLettura)
-        Dim StrScriv As String
-        StrScriv = ""
-        StrScriv = StrLettura
-        MSComm1.Output = StrScriv
+        MSComm1.Output = StrLettura
         Exit Sub
 ErrF2:
         Errore = 1
         FileClose(1)
         Timer3.Enabled = False
         Mem1 = 0
-        If MSComm1.PortOpen = Err1 Then MSComm1.PortOpen = False
+        If MSComm1.PortOpen Then MSComm1.PortOpen = False
         MSG = "File mancante o corrotto! Impossibile trasmettere il file " & NomeFile & ". Programma terminato."
         STY = 0
         Messaggi()
@@ -687,21 +674,18 @@ Tras2:
     Private Sub TxAscii()
         Dim StrLettura As String
         Dim StrScriv As String
-        Dim Err1 As Boolean
 
         'Copia File Ascii
-        Err1 = True
         On Error GoTo ErrF3
         If Mem1 = 0 Then
             FileOpen(1, NomeFile, OpenMode.Input, OpenAccess.Read)
             Mem1 = 1
         End If
 
-        If EOF(1) = Err1 Then GoTo Tras3
+        If EOF(1) Then GoTo Tras3
 
         StrLettura = LineInput(1)
         If StrLettura = "" Then Exit Sub
-        StrScriv = ""
         StrScriv = StrLettura
         ' Aggin per il 2075
         StrScriv = StrScriv & vbCr
