@@ -438,34 +438,34 @@ ErrorCom:
     ''' separated by LF alone.
     ''' </summary>
     Private Sub ISOToAscii(ByVal InBuff As String)
-        Dim [CDec], Buffer, BufferScrivere, [CChar] As String
+        Dim Filtrato, Buffer, BufferScrivere, Carattere As String
         Dim I As Integer
 
         Buffer = InBuff
         If Len(Buffer) = 0 Then Exit Sub
         For I = 1 To Len(Buffer)       'Maschera a zero il bit piu' significativo
-            [CChar] = Mid(Buffer, I, 1)
-            [CChar] = Chr(Asc([CChar]) And &H7F)
-            BufferScrivere = BufferScrivere & [CChar]
+            Carattere = Mid(Buffer, I, 1)
+            Carattere = Chr(Asc(Carattere) And &H7F)
+            BufferScrivere = BufferScrivere & Carattere
         Next I
         Buffer = BufferScrivere
-        [CDec] = "" 'String  o char
+        Filtrato = "" 'String  o char
         For I = 1 To Len(Buffer)       'Costruzione della stringa da inviare
             If Len(Buffer) = 0 Then Exit Sub
             Select Case Asc(Mid(Buffer, I, 1))        ' Testa la stringa
                 Case 10, 32 To 126                                                        'LF e caratteri dallo spazio alla tilde
-                    [CDec] = [CDec] & Mid(Buffer, I, 1)
+                    Filtrato = Filtrato & Mid(Buffer, I, 1)
                 Case Else
 
             End Select
         Next I
-        Buffer = [CDec]
+        Buffer = Filtrato
         RichTextBox1.Text = RichTextBox1.Text & Buffer
     End Sub
 
 #Region "Subroutine Per La Trasmissione"
     Private Sub Tx_NUM750_AsciiToISO()
-        Dim Peso, PArita As Object
+        Dim Peso, Parita As Object
         Dim StrScriv As String
         Dim StrLettura As String
         Dim I, J As Object
@@ -490,15 +490,15 @@ ErrorCom:
         StrScriv = ""
         For I = 1 To Len(StrLettura)
             Peso = 1
-            PArita = 0
+            Parita = 0
             ' Counts the ones in bits 0 to 6. When the count is odd, bit 7 is set so the byte has
             ' even parity. For example, "1" (&H31, three ones) goes out as &HB1, while "G" (&H47,
             ' four ones) goes out unchanged.
             For J = 1 To 7                  ' calcolo parita pari
-                If (Asc(Mid(StrLettura, I, 1)) And Peso) > 0 Then PArita = PArita + 1
+                If (Asc(Mid(StrLettura, I, 1)) And Peso) > 0 Then Parita = Parita + 1
                 Peso = Peso + Peso
             Next J
-            If PArita Mod 2 = 0 Then
+            If Parita Mod 2 = 0 Then
                 StrScriv = StrScriv & Mid(StrLettura, I, 1)
             Else
                 StrScriv = StrScriv & Chr(Asc(Mid(StrLettura, I, 1)) Or &H80)
@@ -550,7 +550,7 @@ Tras1:
     ''' </summary>
     Private Sub Tx_FANUC_AsciiToISO()
 
-        Dim Peso, PArita As Object
+        Dim Peso, Parita As Object
         Dim StrScriv As String
         Dim StrLettura As String
         Dim I, J As Object
@@ -569,12 +569,12 @@ Tras1:
         StrScriv = ""
         For I = 1 To Len(StrLettura)
             Peso = 1
-            PArita = 0
+            Parita = 0
             For J = 1 To 7                  ' calcolo parita pari
-                If (Asc(Mid(StrLettura, I, 1)) And Peso) > 0 Then PArita = PArita + 1
+                If (Asc(Mid(StrLettura, I, 1)) And Peso) > 0 Then Parita = Parita + 1
                 Peso = Peso + Peso
             Next J
-            If PArita Mod 2 = 0 Then
+            If Parita Mod 2 = 0 Then
                 StrScriv = StrScriv & Mid(StrLettura, I, 1)
             Else
                 StrScriv = StrScriv & Chr(Asc(Mid(StrLettura, I, 1)) Or &H80)
